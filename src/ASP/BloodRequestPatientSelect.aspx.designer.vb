@@ -12,6 +12,7 @@ Namespace ASP
     <System.Runtime.CompilerServices.CompilerGlobalScope()>
     Public Class bloodbank_bloodrequestpatientselect_aspx
         Inherits Global.BloodBank_BloodRequestPatientSelect
+        Implements System.Web.SessionState.IRequiresSessionState
 
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object
@@ -738,7 +739,7 @@ Namespace ASP
             Me.UpdatePanel2 = ctrl
             ctrl.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf Me.__BuildControl__control4))
             ctrl.ID = "UpdatePanel2"
-            CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 100%; height: 100% ;  box-sizing : border-box;")
+            If TypeOf ctrl Is IAttributeAccessor Then CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 100%; height: 100% ;  box-sizing : border-box;")
             Me.__BuildControl__control35(ctrl.Triggers)
             Return ctrl
         End Function
