@@ -1,6 +1,9 @@
 Imports System.Configuration
 Imports MySqlConnector
 
+' The tests share one database, one site and one log file.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>Puts the rows that a test needs into the database, its values as parameters @0, @1, ...</summary>
 Friend Module TestDatabase
 
