@@ -164,6 +164,8 @@ Partial Class BloodBank_BloodRequestPatientSelect
 
         Catch ex As Exception
             dtPatient.Dispose()
+            objCom.AddToLogFile("Method : " & Reflection.MethodBase.GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            ShowMessage("Error while searching patient", False)
         End Try
     End Sub
 
@@ -247,6 +249,8 @@ Partial Class BloodBank_BloodRequestPatientSelect
 
         Catch ex As Exception
             dtPatient.Dispose()
+            objCom.AddToLogFile("Method : " & Reflection.MethodBase.GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            ShowMessage("Error while searching patient", False)
         End Try
     End Sub
 
@@ -295,7 +299,7 @@ Partial Class BloodBank_BloodRequestPatientSelect
     Public Function IsEmail(ByVal email As String) As Boolean
         ' The pattern has only lower-case ranges and no ignore-case option, so addresses
         ' containing capitals fail.
-        Static emailExpression As Regex = New Regex(("^[_a-z0-9-]+(.[a-z0-9-]+)@[a-z0-9-]+(.[a-z0-9-]+)*(.[a-z]{2,4})$"))
+        Static emailExpression As Regex = New Regex(("^[_a-z0-9-]+(.[a-z0-9-]+)*@[a-z0-9-]+(.[a-z0-9-]+)*(.[a-z]{2,4})$"))
         Return emailExpression.IsMatch(email)
 
     End Function
@@ -338,6 +342,11 @@ Partial Class BloodBank_BloodRequestPatientSelect
         Dim dtDoctor As New DataTable
         Dim dtVisit As New DataTable
         Dim objCom As New GenFunction
+        ' The fields are emptied first, so no number of an earlier selected patient is handed on.
+        hdnIpno.Value = ""
+        hdnVisitno.Value = ""
+        hdnIpOp.Value = ""
+        hdnDocode.Value = ""
         dtTemp = objPatBLL.GetIPNumber(hdnPtno.Value.Trim)
 
         ' An inpatient admission wins over a visit. The visit lookup runs only when no row comes

@@ -125,6 +125,8 @@ Public Class PageTests
         Dim page As New PageClient(callFrom)
         page.Boxes("txtSearchFullName") = "pgselect"
         page.Click("btnSearch")
+        ' The other patient is selected first in the same form: nothing of theirs may be handed on.
+        page.SelectPatient(If(ptNo = "PGL1", "PGL2", "PGL1"))
         page.SelectPatient(ptNo)
         Assert.Contains("$(document).ready(function() {   " & expectedCall & "});", page.Html)
     End Sub
