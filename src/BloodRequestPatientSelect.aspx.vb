@@ -299,7 +299,7 @@ Partial Class BloodBank_BloodRequestPatientSelect
     Public Function IsEmail(ByVal email As String) As Boolean
         ' The pattern has only lower-case ranges and no ignore-case option, so addresses
         ' containing capitals fail.
-        Static emailExpression As Regex = New Regex(("^[_a-z0-9-]+(.[a-z0-9-]+)*@[a-z0-9-]+(.[a-z0-9-]+)*(.[a-z]{2,4})$"))
+        Static emailExpression As Regex = New Regex("^[_a-z0-9-]+(.[a-z0-9-]+)*@[a-z0-9-]+(.[a-z0-9-]+)*(.[a-z]{2,4})$")
         Return emailExpression.IsMatch(email)
 
     End Function
@@ -337,11 +337,9 @@ Partial Class BloodBank_BloodRequestPatientSelect
 
     Private Sub GetIPNumber()
         Dim objPatBLL As New PatientBLL
-        Dim objCriteria As New Criteria
         Dim dtTemp As New DataTable
         Dim dtDoctor As New DataTable
         Dim dtVisit As New DataTable
-        Dim objCom As New GenFunction
         ' The fields are emptied first, so no number of an earlier selected patient is handed on.
         hdnIpno.Value = ""
         hdnVisitno.Value = ""
@@ -355,7 +353,7 @@ Partial Class BloodBank_BloodRequestPatientSelect
 
             dtVisit = objPatBLL.GetVisitNumber(hdnPtno.Value.Trim)
             If dtVisit.Rows.Count > 0 Then
-                If Not IsDBNull((dtVisit.Rows(0).Item("VSC_SLNO"))) Then
+                If Not IsDBNull(dtVisit.Rows(0).Item("VSC_SLNO")) Then
                     ' A visit number marks the patient as OP, and the doctor is then looked up by
                     ' that visit.
                     hdnVisitno.Value = dtVisit.Rows(0).Item("VSC_SLNO")
@@ -363,7 +361,7 @@ Partial Class BloodBank_BloodRequestPatientSelect
 
                     dtDoctor = objPatBLL.GetDocodeOP(hdnVisitno.Value)
                     If dtDoctor.Rows.Count > 0 Then
-                        If Not IsDBNull((dtDoctor.Rows(0).Item("DO_CODE"))) Then
+                        If Not IsDBNull(dtDoctor.Rows(0).Item("DO_CODE")) Then
                             hdnDocode.Value = dtDoctor.Rows(0).Item("DO_CODE")
                         End If
                     End If
@@ -373,14 +371,14 @@ Partial Class BloodBank_BloodRequestPatientSelect
 
         ElseIf (dtTemp.Rows.Count >= 1) Then
 
-            If Not IsDBNull((dtTemp.Rows(0).Item("Ipno"))) Then
+            If Not IsDBNull(dtTemp.Rows(0).Item("Ipno")) Then
                 ' A non-null Ipno marks the patient as IP, and the doctor is looked up by that
                 ' admission.
                 hdnIpno.Value = dtTemp.Rows(0).Item("Ipno")
                 hdnIpOp.Value = "IP"
                 dtDoctor = objPatBLL.GetDocodeIP(hdnIpno.Value)
                 If dtDoctor.Rows.Count > 0 Then
-                    If Not IsDBNull((dtDoctor.Rows(0).Item("DO_CODE"))) Then
+                    If Not IsDBNull(dtDoctor.Rows(0).Item("DO_CODE")) Then
                         hdnDocode.Value = dtDoctor.Rows(0).Item("DO_CODE")
                     End If
                 End If
