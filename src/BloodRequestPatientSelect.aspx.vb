@@ -64,7 +64,7 @@ Partial Class BloodBank_BloodRequestPatientSelect
         Dim objBloodBankBll As New BloodBankBLL
         Dim objCriteria As New Criteria
         Dim dtPatient As New DataTable
-        Dim dttemp2 As New DataTable
+        Dim dtBlocked As New DataTable
         Dim objCom As New GenFunction
 
         Try
@@ -121,14 +121,14 @@ Partial Class BloodBank_BloodRequestPatientSelect
             Else
                 IsExpired = objPatBLL.CheckIfPatientDead(txtSearchPatientID.Value.Trim())
 
-                dttemp2 = objBloodBankBll.checkBlockedPatient(txtSearchPatientID.Value.Trim())
+                dtBlocked = objBloodBankBll.checkBlockedPatient(txtSearchPatientID.Value.Trim())
                 ' PTC_STOP "Y" stops the search after the block message. Any other value shows
                 ' Msg, and the search goes on.
-                If Not IsNothing(dttemp2) And dttemp2.Rows.Count > 0 Then
+                If Not IsNothing(dtBlocked) And dtBlocked.Rows.Count > 0 Then
                     Dim blockId As String
                     Dim Msg As String
-                    blockId = dttemp2.Rows(0).Item("PTC_STOP").ToString
-                    Msg = dttemp2.Rows(0).Item("Msg").ToString
+                    blockId = dtBlocked.Rows(0).Item("PTC_STOP").ToString
+                    Msg = dtBlocked.Rows(0).Item("Msg").ToString
                     If blockId = "Y" Then
                         ShowMessage("Blocked " + Msg, True)
                         Return
@@ -337,7 +337,7 @@ Partial Class BloodBank_BloodRequestPatientSelect
 
     Private Sub GetIPNumber()
         Dim objPatBLL As New PatientBLL
-        Dim dtTemp As New DataTable
+        Dim dtAdmission As New DataTable
         Dim dtDoctor As New DataTable
         Dim dtVisit As New DataTable
         ' The fields are emptied first, so no number of an earlier selected patient is handed on.
@@ -345,11 +345,11 @@ Partial Class BloodBank_BloodRequestPatientSelect
         hdnVisitno.Value = ""
         hdnIpOp.Value = ""
         hdnDocode.Value = ""
-        dtTemp = objPatBLL.GetIPNumber(hdnPtno.Value.Trim)
+        dtAdmission = objPatBLL.GetIPNumber(hdnPtno.Value.Trim)
 
         ' An inpatient admission wins over a visit. The visit lookup runs only when no row comes
         ' back or Ipno is blank.
-        If (dtTemp.Rows.Count <= 0 OrElse dtTemp.Rows(0).Item("Ipno").ToString.Trim.Length <= 0) Then
+        If (dtAdmission.Rows.Count <= 0 OrElse dtAdmission.Rows(0).Item("Ipno").ToString.Trim.Length <= 0) Then
 
             dtVisit = objPatBLL.GetVisitNumber(hdnPtno.Value.Trim)
             If dtVisit.Rows.Count > 0 Then
@@ -369,12 +369,12 @@ Partial Class BloodBank_BloodRequestPatientSelect
             End If
 
 
-        ElseIf (dtTemp.Rows.Count >= 1) Then
+        ElseIf (dtAdmission.Rows.Count >= 1) Then
 
-            If Not IsDBNull(dtTemp.Rows(0).Item("Ipno")) Then
+            If Not IsDBNull(dtAdmission.Rows(0).Item("Ipno")) Then
                 ' A non-null Ipno marks the patient as IP, and the doctor is looked up by that
                 ' admission.
-                hdnIpno.Value = dtTemp.Rows(0).Item("Ipno")
+                hdnIpno.Value = dtAdmission.Rows(0).Item("Ipno")
                 hdnIpOp.Value = "IP"
                 dtDoctor = objPatBLL.GetDocodeIP(hdnIpno.Value)
                 If dtDoctor.Rows.Count > 0 Then
